@@ -1,0 +1,85 @@
+#!/usr/bin/env bash
+# The pharmacy screen's commands: ./run.sh install | build | start | stop | test
+set -euo pipefail
+cd "$(dirname "$0")"
+ROOT=$PWD
+RUN=$ROOT/.run          # logs, pid files and the web server's settings
+PGDATA=$ROOT/.pgdata    # the database's data folder
+PORT=${PORT:-8080}
+PGPORT=5433
+PGBIN=/usr/lib/postgresql/15/bin
+
+install() {
+    apt-get update
+    DEBIAN_FRONTEND=noninteractive apt-get install -y postgresql-15 mono-fastcgi-server4 nginx-light chromium chromium-driver
+}
+
+build() {
+    dotnet build src/App.vbproj
+    ln -sfn ../stubs src/stubs     # the sign-in stand-in is served inside the application
+}
+
+database() {
+    mkdir -p "$RUN"
+    if [ ! -d "$PGDATA" ]; then
+        mkdir -p "$PGDATA" && chown postgres "$PGDATA"
+        su postgres -c "$PGBIN/initdb -A trust -U postgres -D '$PGDATA'" >/dev/null
+    fi
+    chown postgres "$RUN"
+    su postgres -c "$PGBIN/pg_ctl -D '$PGDATA' -l '$RUN/postgres.log' -o '-p $PGPORT -k $RUN -c listen_addresses=127.0.0.1' -w start" >/dev/null
+    psql -h 127.0.0.1 -p $PGPORT -U postgres -q -c 'DROP DATABASE IF EXISTS pharmacy' -c 'CREATE DATABASE pharmacy'
+    psql -h 127.0.0.1 -p $PGPORT -U postgres -q -d pharmacy -v ON_ERROR_STOP=1 -f src/App_Data/schema.sql -f stubs/sample-data.sql
+}
+
+start() {
+    stop
+    database
+    cat > "$RUN/nginx.conf" <<CONF
+user root;
+pid $RUN/nginx.pid;
+error_log $RUN/nginx-error.log;
+events {}
+http {
+    access_log off;
+    client_body_temp_path $RUN;
+    fastcgi_temp_path $RUN;
+    server {
+        listen 127.0.0.1:$PORT;
+        root $ROOT/src;
+        location / {
+            include /etc/nginx/fastcgi_params;
+            fastcgi_param PATH_INFO "";
+            fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
+            fastcgi_pass 127.0.0.1:9000;
+        }
+    }
+}
+CONF
+    PATH=$ROOT/stubs:$PATH nohup fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:9000 \
+        > "$RUN/mono.log" 2>&1 &
+    echo $! > "$RUN/mono.pid"
+    nginx -c "$RUN/nginx.conf" -p "$RUN"
+    local url=http://127.0.0.1:$PORT/Pharmacy/CPOEMedicines.aspx
+    for _ in $(seq 120); do
+        curl -s -o /dev/null "$url" && break
+        sleep 1
+    done
+    echo "The screen is at $url"
+}
+
+stop() {
+    [ -f "$RUN/nginx.pid" ] && nginx -c "$RUN/nginx.conf" -p "$RUN" -s stop 2>/dev/null || true
+    [ -f "$RUN/mono.pid" ] && kill "$(cat "$RUN/mono.pid")" 2>/dev/null || true
+    rm -f "$RUN/nginx.pid" "$RUN/mono.pid"
+    [ -f "$PGDATA/postmaster.pid" ] && su postgres -c "$PGBIN/pg_ctl -D '$PGDATA' -w stop" >/dev/null || true
+}
+
+test() {
+    build
+    start
+    trap stop EXIT
+    npm --silent install >/dev/null 2>&1 || true
+    SITE_URL=http://127.0.0.1:$PORT dotnet test tests/Tests.vbproj
+}
+
+"$@"
