@@ -3,8 +3,8 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
-RUN=$ROOT/.run          # logs, pid files and the web server's settings
-PGDATA=$ROOT/.pgdata    # the database's data folder
+RUN=$ROOT/.run                   # logs, pid files and the web server's settings
+PG=${TMPDIR:-/tmp}/pharmacy-pg   # the database's folder, where its user, postgres, can reach it
 PORT=${PORT:-8080}
 PGPORT=5433
 PGBIN=/usr/lib/postgresql/15/bin
@@ -20,19 +20,20 @@ build() {
 }
 
 database() {
-    mkdir -p "$RUN"
-    if [ ! -d "$PGDATA" ]; then
-        mkdir -p "$PGDATA" && chown postgres "$PGDATA"
-        su postgres -c "$PGBIN/initdb -A trust -U postgres -D '$PGDATA'" >/dev/null
+    if [ ! -d "$PG/data" ]; then
+        mkdir -p "$PG" && chown postgres "$PG"
+        su postgres -c "$PGBIN/initdb -A trust -U postgres -D '$PG/data'" >/dev/null
     fi
-    chown postgres "$RUN"
-    su postgres -c "$PGBIN/pg_ctl -D '$PGDATA' -l '$RUN/postgres.log' -o '-p $PGPORT -k $RUN -c listen_addresses=127.0.0.1' -w start" >/dev/null
+    su postgres -c "$PGBIN/pg_ctl -D '$PG/data' -l '$PG/postgres.log' -o '-p $PGPORT -k $PG -c listen_addresses=127.0.0.1' -w start" >/dev/null
+    export PGOPTIONS='-c client_min_messages=warning'
     psql -h 127.0.0.1 -p $PGPORT -U postgres -q -c 'DROP DATABASE IF EXISTS pharmacy' -c 'CREATE DATABASE pharmacy'
     psql -h 127.0.0.1 -p $PGPORT -U postgres -q -d pharmacy -v ON_ERROR_STOP=1 -f src/App_Data/schema.sql -f stubs/sample-data.sql
 }
 
 start() {
+    build
     stop
+    mkdir -p "$RUN"
     database
     cat > "$RUN/nginx.conf" <<CONF
 user root;
@@ -71,14 +72,12 @@ stop() {
     [ -f "$RUN/nginx.pid" ] && nginx -c "$RUN/nginx.conf" -p "$RUN" -s stop 2>/dev/null || true
     [ -f "$RUN/mono.pid" ] && kill "$(cat "$RUN/mono.pid")" 2>/dev/null || true
     rm -f "$RUN/nginx.pid" "$RUN/mono.pid"
-    [ -f "$PGDATA/postmaster.pid" ] && su postgres -c "$PGBIN/pg_ctl -D '$PGDATA' -w stop" >/dev/null || true
+    [ -f "$PG/data/postmaster.pid" ] && su postgres -c "$PGBIN/pg_ctl -D '$PG/data' -w stop" >/dev/null || true
 }
 
 test() {
-    build
     start
     trap stop EXIT
-    npm --silent install >/dev/null 2>&1 || true
     SITE_URL=http://127.0.0.1:$PORT dotnet test tests/Tests.vbproj
 }
 
