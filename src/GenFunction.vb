@@ -17,7 +17,7 @@ Public Class GenFunction
 
     ''' <summary>Runs the script in the browser once the page has loaded, on full and partial (UpdatePanel) loads alike.</summary>
     Public Sub RunScript(ByVal page As Page, ByVal script As String, ByVal hasScriptTags As Boolean)
-        ScriptManager.RegisterStartupScript(page, page.GetType(), script, script, Not hasScriptTags)
+        ScriptManager.RegisterStartupScript(page, page.GetType(), script, If(hasScriptTags, script, script & ";"), Not hasScriptTags)
     End Sub
 
     ''' <summary>Appends the message and the exception to the log file that Web.config names.</summary>
