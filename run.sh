@@ -12,11 +12,18 @@ PGBIN=/usr/lib/postgresql/15/bin
 install() {
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y postgresql-15 mono-fastcgi-server4 nginx-light chromium chromium-driver
+    npm ci
 }
 
 build() {
     dotnet build src/App.vbproj
     ln -sfn ../stubs src/stubs     # the sign-in stand-in is served inside the application
+    local ui=node_modules/jquery-ui
+    mkdir -p src/jqueryui/js src/jqueryui/css/cupertino
+    cp node_modules/jquery/jquery.js src/jqueryui/js/jquery-1.9.0.js
+    sed 1d $ui/jquery-ui.js > src/jqueryui/js/jquery-ui-1.10.5.js    # less its CommonJS require line
+    cp $ui/themes/cupertino/jquery-ui.css src/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css
+    cp -r $ui/themes/cupertino/images src/jqueryui/css/cupertino/
 }
 
 database() {

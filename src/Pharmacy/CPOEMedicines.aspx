@@ -6,6 +6,7 @@
     <meta http-equiv="Content-Type" content="text/html; charset=utf-8" />
    <title >Patient wise bill search</title>
     <script type="text/javascript" src="../jqueryui/js/jquery-1.9.0.js"></script>
+    <script type="text/javascript" src="../jqueryui/js/jquery-ui-1.10.5.js"></script>
      <link href="../CSS/EMRStyle.css" rel="stylesheet" type="text/css" />
     <script src="../jqueryui/js/date.js" type="text/javascript"></script>
     <script src="../jqueryui/js/commonScript.js" type="text/javascript"></script>
@@ -99,7 +100,10 @@
                           <div id="Div2" class="bodyContent clsrepeatdiv clsrepeatloading">
                             <asp:Repeater ID="rptCPEOMedSearch" runat="server">
                                 <HeaderTemplate>
-                                    
+                                    <table id="tblCPOEMed" style="width: 100%;">
+                                        <tr>
+                                            <th>Sl No</th><th>Type</th><th>Date</th><th>Patient No</th><th>Name</th><th>Gender</th><th>Age</th><th>Doctor</th><th>Print</th><th class="clsDigitalbill">Send</th>
+                                        </tr>
                                 </HeaderTemplate>
                                 <ItemTemplate>
                                     
