@@ -67,6 +67,16 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
+    Public Sub PrintBillOfARowWithNoConsultationSaysSo()
+        SignIn("H01")
+        Js("$('input[id*=_hdfvscsno_]').val('0')")
+        RowOf("PT000012").FindElement(By.CssSelector(".btnclass img")).Click()
+        WaitFor("$('#divMessage').is(':visible')")
+        Assert.Equal("No consultation was found for this bill.", Js("$('#divMessage').text()"))
+        Assert.Single(_driver.WindowHandles)
+    End Sub
+
+    <Fact>
     Public Sub EmailAndWhatsAppOpenForTheRowsPatientOnlyWhereTheHospitalSendsDigitalBills()
         SignIn("H01")
         Js("window.open = function (url) { window.opened = url; }")
