@@ -69,7 +69,7 @@ CONF
     nginx -c "$RUN/nginx.conf" -p "$RUN"
     local url=http://127.0.0.1:$PORT/Pharmacy/CPOEMedicines.aspx
     for _ in $(seq 120); do
-        curl -s -o /dev/null "$url" && break
+        curl -sf -o /dev/null "$url" && break
         sleep 1
     done
     echo "The screen is at $url"
