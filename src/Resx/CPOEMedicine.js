@@ -9,7 +9,7 @@ function CPOEMedSearch() {
     showDigitalBill();
     Sys.WebForms.PageRequestManager.getInstance().add_endRequest(showDigitalBill);
     // the rows come back through the UpdatePanel, so the clicks are bound by delegation
-    $(document).on("click", ".btnclass img", function () { printBill($(this).closest("tr")); });
+    $(document).on("click", ".btnclass img", function () { printBill(this); });
     $(document).on("click", "[id=btnEmailPresc]", function () {
         var row = rowOf(this);
         window.open("mailto:" + row.value("hdnPtcMail") + "?subject=" + encodeURIComponent(row.billText()));
@@ -36,8 +36,8 @@ function rowOf(element) {
     return row;
 }
 
-function printBill(tr) {
-    var row = rowOf(tr);
+function printBill(button) {
+    var row = rowOf(button);
     var paramData = { patType: row.value("hfpattype"), ipNo: row.value("hdfIpNo"), ptNo: row.value("hdfptno"),
         doCode: row.value("hdfDocode"), reqdate: row.value("hdfreqdate"), vscslno: row.value("hdfvscsno") };
     $.ajax({
