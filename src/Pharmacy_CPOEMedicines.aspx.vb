@@ -104,6 +104,9 @@ Partial Class Pharmacy_CPOEMedicines
             rptCPEOMedSearch.DataBind()
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            rptCPEOMedSearch.DataSource = Nothing
+            rptCPEOMedSearch.DataBind()
+            _genFun.RunScript(Me, "alert('The orders could not be loaded.')", False)
         End Try
     End Sub
 
