@@ -147,7 +147,7 @@ Partial Class Pharmacy_CPOEMedicines
             Return rePortData
         Catch ex As Exception
             _gen.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
-            Return Nothing
+            Throw
         End Try
 
 

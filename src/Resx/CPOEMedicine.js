@@ -62,6 +62,9 @@ function printBill(button) {
                 $("<tr>").append($("<th>").text(line[0]), $("<td>").text(line[1])).appendTo(bill.document.getElementById("bill"));
             });
             bill.print();
+        },
+        error: function () {
+            $("#divMessage").text("The bill could not be loaded.").show();
         }
     });
 }
