@@ -125,7 +125,7 @@
                                                         runat="server" />
                                                     <input type="hidden" id="hdfIpNo" value='<%# Convert.tostring(Container.Dataitem("IP_NO"))%>'
                                                         runat="server" />
-                                                    <input type="hidden" id="hdfreqdate" value='<%# Convert.tostring(new GenFunction().GetDateString(Container.Dataitem("reqdate"),"dd/MM/yyyy"))%>'
+                                                    <input type="hidden" id="hdfreqdate" value='<%# new GenFunction().GetDateString(Container.Dataitem("reqdate"),"dd/MM/yyyy")%>'
                                                         runat="server" />
                                                     <input type="hidden" id="hdnBmcSlno" value='<%# Convert.tostring(Container.Dataitem("BMC_SLNO"))%>'
                                                         runat="server" />

@@ -29,7 +29,7 @@ Partial Class Pharmacy_CPOEMedicines
                 GetData()
             End If
 
-            Dim dtCHEC As New DataTable()
+            Dim dtCHEC As DataTable
             Dim obj As New BillingBLL()
             dtCHEC = obj.GetAssameBillType(Session("HoCode"))
             If dtCHEC.Rows.Count > 0 Then
@@ -45,10 +45,6 @@ Partial Class Pharmacy_CPOEMedicines
 
     Public Sub GetData()
         Try
-            Dim patName As String = txtFrom.Text
-            Dim patNo As String = ""
-            Dim doctor As String = txtTo.Text
-
             Dim billingObj As New PharmacyBLL()
 
             Dim fromDate As DateTime
@@ -98,7 +94,7 @@ Partial Class Pharmacy_CPOEMedicines
 
             End If
             hdnType.Value = hptype
-            _dt = billingObj.GetCPOEMedicineDetails(txtPatientName.Value.ToString().Trim(), txtPatientNo.Value.ToString().Trim(), txtDoctor.Value.Trim(), fromDate, toDate, hptype, NeedSlip)
+            _dt = billingObj.GetCPOEMedicineDetails(txtPatientName.Value.Trim(), txtPatientNo.Value.Trim(), txtDoctor.Value.Trim(), fromDate, toDate, hptype, NeedSlip)
 
             rptCPEOMedSearch.DataSource = _dt
             rptCPEOMedSearch.DataBind()
@@ -139,9 +135,9 @@ Partial Class Pharmacy_CPOEMedicines
                 IPtoOp = opBLl.GetOpConsultation(paramData.Item("vscslno"), paramData.Item("ptNo"), paramData.Item("doCode"), "N")
             End If
             If (paramData.Item("patType") = "IP") Then
-                rePortData.Add("OpnKey", CStr(IPRegDto.OpnKey))
+                rePortData.Add("OpnKey", IPRegDto.OpnKey)
             Else
-                rePortData.Add("OpnKey", CStr(IPtoOp.OpnKey))
+                rePortData.Add("OpnKey", IPtoOp.OpnKey)
             End If
 
             Return rePortData
