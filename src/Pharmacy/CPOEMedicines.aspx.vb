@@ -29,12 +29,12 @@ Partial Class Pharmacy_CPOEMedicines
                 GetData()
             End If
 
-            Dim dtCHEC As DataTable
+            Dim dtBillType As DataTable
             Dim obj As New BillingBLL()
-            dtCHEC = obj.GetAssameBillType(Session("HoCode"))
-            If dtCHEC.Rows.Count > 0 Then
+            dtBillType = obj.GetAssameBillType(Session("HoCode"))
+            If dtBillType.Rows.Count > 0 Then
 
-                hdnDigitalPrint.Value = dtCHEC.Rows(0)("MHC_DIGITALBILL").ToString()
+                hdnDigitalPrint.Value = dtBillType.Rows(0)("MHC_DIGITALBILL").ToString()
 
             End If
 
@@ -45,7 +45,7 @@ Partial Class Pharmacy_CPOEMedicines
 
     Public Sub GetData()
         Try
-            Dim billingObj As New PharmacyBLL()
+            Dim pharmacyObj As New PharmacyBLL()
 
             Dim fromDate As DateTime
             Dim toDate As DateTime
@@ -94,7 +94,7 @@ Partial Class Pharmacy_CPOEMedicines
 
             End If
             hdnType.Value = hptype
-            _dt = billingObj.GetCPOEMedicineDetails(txtPatientName.Value.Trim(), txtPatientNo.Value.Trim(), txtDoctor.Value.Trim(), fromDate, toDate, hptype, NeedSlip)
+            _dt = pharmacyObj.GetCPOEMedicineDetails(txtPatientName.Value.Trim(), txtPatientNo.Value.Trim(), txtDoctor.Value.Trim(), fromDate, toDate, hptype, NeedSlip)
 
             rptCPEOMedSearch.DataSource = _dt
             rptCPEOMedSearch.DataBind()
@@ -119,28 +119,28 @@ Partial Class Pharmacy_CPOEMedicines
     <WebMethod()>
     Public Shared Function SelectOpnKey(ByVal paramData As Dictionary(Of String, String)) As Dictionary(Of String, String)
 
-        Dim rePortData As New Dictionary(Of String, String)()
+        Dim reportData As New Dictionary(Of String, String)()
 
         Dim _gen As New GenFunction()
         Try
-            Dim IPtoOp As New OpConsultDto()
+            Dim OpRegDto As New OpConsultDto()
             Dim IPRegDto As New IPConsultDto()
-            Dim opBLl As New OpConsultBLL()
-            Dim ipBLl As New IPConsultBLL()
+            Dim opBLL As New OpConsultBLL()
+            Dim ipBLL As New IPConsultBLL()
             Dim RegDate As System.DateTime
             If (paramData.Item("patType") = "IP") Then
                 _gen.ConvertToDate(paramData.Item("reqdate"), RegDate, "dd/MM/yyyy")
-                IPRegDto = ipBLl.GetIPConsultation(paramData.Item("ipNo"), paramData.Item("ptNo"), paramData.Item("doCode"), Nothing, "", "", RegDate)
+                IPRegDto = ipBLL.GetIPConsultation(paramData.Item("ipNo"), paramData.Item("ptNo"), paramData.Item("doCode"), Nothing, "", "", RegDate)
             Else
-                IPtoOp = opBLl.GetOpConsultation(paramData.Item("vscslno"), paramData.Item("ptNo"), paramData.Item("doCode"), "N")
+                OpRegDto = opBLL.GetOpConsultation(paramData.Item("vscslno"), paramData.Item("ptNo"), paramData.Item("doCode"), "N")
             End If
             If (paramData.Item("patType") = "IP") Then
-                rePortData.Add("OpnKey", IPRegDto.OpnKey)
+                reportData.Add("OpnKey", IPRegDto.OpnKey)
             Else
-                rePortData.Add("OpnKey", IPtoOp.OpnKey)
+                reportData.Add("OpnKey", OpRegDto.OpnKey)
             End If
 
-            Return rePortData
+            Return reportData
         Catch ex As Exception
             _gen.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " , Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
             Throw
